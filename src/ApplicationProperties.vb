@@ -14,7 +14,7 @@ Public Class AppConfig
     Public Property Bounds As Rectangle
     Private ReadOnly myEmptyWindowBounds As Rectangle = New Rectangle(0, 0, 0, 0)
     Public Property WindowState As FormWindowState
-    Private Const myDefaultWindowState As FormWindowState = Windows.Forms.FormWindowState.Normal
+    Private Const myDefaultWindowState As FormWindowState = FormWindowState.Normal
 
     Public Property VerboseLoggingEnabled As Boolean
     Private Const myDefaultVerboseLoggingEnabled As Boolean = False

@@ -39,7 +39,7 @@ Public Class FrmMain
     ''' Key "Antenna-&lt;n&gt;" maps to "&lt;n&gt;", where n is a reader antenna number. Reads from
     ''' antennas with no key are dropped in mRFIDCtrl_OnTagsObservedT.
     ''' </summary>
-    Private mAntMapping As Dictionary(Of String, String)
+    Private mAntMapping As New Dictionary(Of String, String)
 
     Private mNET As CoreClientControl
     Private mIsCoreCommunicating As Boolean
@@ -60,18 +60,18 @@ Public Class FrmMain
     ''' antenna, and SetRFIDConfig reads them by that shared index.
     ''' </summary>
     Private AntPortalList As List(Of String)
-    Private ant_tx_list As List(Of Double)
-    Private ant_rx_list As List(Of Integer)
-    Private ant_ena_list As List(Of Boolean)
+    Private ant_tx_list As New List(Of Double)
+    Private ant_rx_list As New List(Of Integer)
+    Private ant_ena_list As New List(Of Boolean)
 
-    Private ant_id_list As List(Of String)
+    Private ant_id_list As New List(Of String)
     Private isReaderConnecting As Boolean
 
     ''' <summary>
     ''' Holds "&lt;TID&gt;_&lt;portal&gt;" keys shown since the last daily reset. It drives the
     ''' Duplicate column.
     ''' </summary>
-    Private tagsProcessingList As List(Of String)
+    Private tagsProcessingList As New List(Of String)
 
     Public Const EVENTLOGGER_SOURCE As String = "Zenvilix.ScanningPortal"
     Public Const EVENTLOGGER_LOGNAME As String = "CabineTrack"
