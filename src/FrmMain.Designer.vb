@@ -162,6 +162,7 @@ Partial Class FrmMain
         Me.dgvTagItems.RowHeadersDefaultCellStyle = DataGridViewCellStyle14
         Me.dgvTagItems.RowHeadersWidth = 72
         Me.dgvTagItems.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
+        Me.dgvTagItems.RowTemplate.Height = 30
         DataGridViewCellStyle15.Font = New System.Drawing.Font("Arial", 15.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.dgvTagItems.RowsDefaultCellStyle = DataGridViewCellStyle15
         Me.dgvTagItems.ScrollBars = System.Windows.Forms.ScrollBars.Horizontal

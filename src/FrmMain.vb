@@ -242,6 +242,9 @@ Public Class FrmMain
 
                 Try
                     AntPortalList = App.Configuration.AntPortal.Split("/"c).ToList()
+                    ant_tx_list.Clear()
+                    ant_rx_list.Clear()
+                    ant_ena_list.Clear()
 
                     'Txpower Values
                     Dim ant_pwr_list As List(Of String) = App.Configuration.AntTxPower_dBm.Split("/"c).ToList()
@@ -627,7 +630,7 @@ Public Class FrmMain
         End If
 
         ' Enable the reader if the connection is ok
-        If mAuthSuccessful And lblCoreStatus.Text = "Communicating" Then
+        If mAuthSuccessful And lblCoreStatus.Text = String.Format(lblCoreStatus.Tag.ToString, "Communicating") Then
 
             ' Reads are also enabled from mNET_OnAuthenticationChangedT once the core
             ' authenticates.
@@ -1220,8 +1223,8 @@ Public Class FrmMain
                         App.Configuration.AntPortal += temp_cfg_ant_ptl + "/"
                         App.Configuration.AntTxPower_dBm += temp_cfg_ant_tx + "/"
                         App.Configuration.AntRxSens_dBm += temp_cfg_ant_rx + "/"
-                        ' Enabled is stored as "Y" or "N".
-                        App.Configuration.AntEnabled += If(temp_cfg_ant_enabled <> "False", "Y", "N") + "/"
+                        ' Enabled is stored as "1" or "0", as FrmOptions stores it, so CBool reads it back.
+                        App.Configuration.AntEnabled += If(temp_cfg_ant_enabled <> "False", "1", "0") + "/"
 
                         ' A repeated RFIDAntenna makes Add throw. The error is logged and the
                         ' remaining antennas are skipped.
