@@ -210,7 +210,7 @@ Public Class FrmMain
                 ' reads.
                 If (max_tags_on_screen > App.Configuration.Max_Tags_On_Screen) Then
 
-                    Do Until dgvTagItems.Rows.Count = App.Configuration.Max_Tags_On_Screen
+                    Do While dgvTagItems.Rows.Count > App.Configuration.Max_Tags_On_Screen
                         dgvTagItems.Rows.RemoveAt(App.Configuration.Max_Tags_On_Screen)
                     Loop
 
