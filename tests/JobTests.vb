@@ -142,17 +142,15 @@ Public Class JobTests
     Public Sub J7_GeneralPageRefusesBadFieldsAndSavesGoodOnes()
         Run(Sub(main)
                 Using dialogs As New Dialogs()
-                    dialogs.Answer(Of FrmEnterPassword)(Sub(f) EnterPassword(f, Password)).
-                        Answer(Of FrmOptions)(Sub(f)
-                                                  TryOK(f.txtCoreEndpointName, "", f)
-                                                  TryOK(f.txtDisplayedStation, " ", f)
-                                                  TryOK(f.txtTimeResetCounter, "12:00", f)
-                                                  TryOK(f.txtRescanResetTimer, "0", f)
-                                                  f.txtDisplayedStation.Text = "Gate 7"
-                                                  f.txtMaxTags.Text = "1"
-                                                  f.btnOK.PerformClick()
-                                              End Sub)
-                    main.mnuOptions.PerformClick()
+                    Options(main, dialogs, Password, Sub(f)
+                        TryOK(f.txtCoreEndpointName, "", f)
+                        TryOK(f.txtDisplayedStation, " ", f)
+                        TryOK(f.txtTimeResetCounter, "12:00", f)
+                        TryOK(f.txtRescanResetTimer, "0", f)
+                        f.txtDisplayedStation.Text = "Gate 7"
+                        f.txtMaxTags.Text = "1"
+                        f.btnOK.PerformClick()
+                    End Sub)
                     Assert.Equal({"Incorrect Data: Core Endpoint cannot be empty", "Incorrect Data: Station Name cannot be empty",
                                   "Incorrect Data: Time Reset Counter is invalid format",
                                   "Incorrect Data: Rescan Timer value is invalid format. Can only be number between 1 and 99999"}, dialogs.Seen)
@@ -167,18 +165,16 @@ Public Class JobTests
     Public Sub J8_RfidPageRefusesBadAntennasAndSendsGoodOnesToCoreAndReader()
         Run(Sub(main)
                 Using dialogs As New Dialogs()
-                    dialogs.Answer(Of FrmEnterPassword)(Sub(f) EnterPassword(f, Password)).
-                        Answer(Of FrmOptions)(Sub(f)
-                                                  f.btnRFIDReader.PerformClick()
-                                                  Dim first As DataGridViewRow = f.dgvAntennae.Rows(0)
-                                                  TryOK(first.Cells(2), "32.6", f)
-                                                  TryOK(first.Cells(3), "-71", f)
-                                                  TryOK(f.dgvAntennae.Rows(1).Cells(0), first.Cells(0).Value, f)
-                                                  first.Cells(2).Value = "25"
-                                                  f.txtRescanResetTimer.Text = "5"
-                                                  f.btnOK.PerformClick()
-                                              End Sub)
-                    main.mnuOptions.PerformClick()
+                    Options(main, dialogs, Password, Sub(f)
+                        f.btnRFIDReader.PerformClick()
+                        Dim first As DataGridViewRow = f.dgvAntennae.Rows(0)
+                        TryOK(first.Cells(2), "32.6", f)
+                        TryOK(first.Cells(3), "-71", f)
+                        TryOK(f.dgvAntennae.Rows(1).Cells(0), first.Cells(0).Value, f)
+                        first.Cells(2).Value = "25"
+                        f.txtRescanResetTimer.Text = "5"
+                        f.btnOK.PerformClick()
+                    End Sub)
                     Assert.Equal({"Incorrect Data: Tx Power value is out of range. Please enter value between 10 and 32.5",
                                   "Incorrect Data: Rx Sensitivity value is out of range. Please enter an integer value between -70 and -30",
                                   "Incorrect Data: Duplicate Antennae"}, dialogs.Seen)
@@ -198,15 +194,13 @@ Public Class JobTests
     Public Sub J9_SecurityPageChangesTheAdminPassword()
         Run(Sub(main)
                 Using dialogs As New Dialogs()
-                    dialogs.Answer(Of FrmEnterPassword)(Sub(f) EnterPassword(f, Password)).
-                        Answer(Of FrmOptions)(Sub(f)
-                                                  f.btnSecurity.PerformClick()
-                                                  SetPassword(f, "wrong", "new", "new")
-                                                  SetPassword(f, Password, "new", "other")
-                                                  SetPassword(f, Password, "new", "new")
-                                                  f.btnCancel.PerformClick()
-                                              End Sub)
-                    main.mnuOptions.PerformClick()
+                    Options(main, dialogs, Password, Sub(f)
+                        f.btnSecurity.PerformClick()
+                        SetPassword(f, "wrong", "new", "new")
+                        SetPassword(f, Password, "new", "other")
+                        SetPassword(f, Password, "new", "new")
+                        f.btnCancel.PerformClick()
+                    End Sub)
                     Assert.Equal({"Security: Password combination entered do not match", "Security: New Passwords do not match"}, dialogs.Seen)
                     Assert.True(OptionsOpen(main, dialogs, "new"))
                 End Using
@@ -262,14 +256,18 @@ Public Class JobTests
         AppDomain.CurrentDomain.SetData("max tags", App.Configuration.Max_Tags_On_Screen)
     End Sub
 
+    ''' <summary>Menu → Options with the password given; the action answers the Options form.</summary>
+    Private Shared Sub Options(main As FrmMain, dialogs As Dialogs, text As String, action As Action(Of FrmOptions))
+        dialogs.Answer(Of FrmEnterPassword)(Sub(f) EnterPassword(f, text)).Answer(action)
+        main.mnuOptions.PerformClick()
+    End Sub
+
     Private Shared Function OptionsOpen(main As FrmMain, dialogs As Dialogs, text As String) As Boolean
         Dim shown As Boolean = False
-        dialogs.Answer(Of FrmEnterPassword)(Sub(f) EnterPassword(f, text)).
-            Answer(Of FrmOptions)(Sub(f)
-                                      shown = True
-                                      f.btnCancel.PerformClick()
-                                  End Sub)
-        main.mnuOptions.PerformClick()
+        Options(main, dialogs, text, Sub(f)
+                                         shown = True
+                                         f.btnCancel.PerformClick()
+                                     End Sub)
         Return shown
     End Function
 

@@ -96,10 +96,6 @@ Namespace RenleTro
 
         Public Property FocusControl As Control
 
-        Public Sub New()
-            Text = "⌨"
-        End Sub
-
         Protected Overrides Sub OnClick(e As EventArgs)
             MyBase.OnClick(e)
             If FocusControl IsNot Nothing Then FocusControl.Focus()
