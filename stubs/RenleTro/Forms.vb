@@ -26,17 +26,21 @@ Namespace RenleTro.Windows.Forms
 
             Using frm As New Form With {.Text = caption, .Font = New Font(FontFamily.GenericSansSerif, 18.0!),
                                         .FormBorderStyle = FormBorderStyle.FixedDialog, .StartPosition = FormStartPosition.CenterScreen,
-                                        .MinimizeBox = False, .MaximizeBox = False, .ShowInTaskbar = False,
-                                        .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
-                Dim layout As New FlowLayoutPanel With {.FlowDirection = FlowDirection.TopDown, .AutoSize = True, .Padding = New Padding(20)}
-                Dim buttonRow As New FlowLayoutPanel With {.AutoSize = True}
-                layout.Controls.Add(New Label With {.Text = text, .AutoSize = True, .MaximumSize = New Size(700, 0)})
+                                        .MinimizeBox = False, .MaximizeBox = False, .ShowInTaskbar = False}
+                Dim message As New Label With {.Text = text, .Location = New Point(20, 20)}
+                frm.Controls.Add(message)
+                message.Size = message.GetPreferredSize(New Size(700, 0))
+                Dim x As Integer = 20
+                Dim choices As New List(Of Button)
                 For Each result As DialogResult In results
-                    buttonRow.Controls.Add(New Button With {.Text = result.ToString(), .DialogResult = result, .AutoSize = True})
+                    Dim button As New Button With {.Text = result.ToString(), .DialogResult = result, .AutoSize = True}
+                    frm.Controls.Add(button)
+                    button.Location = New Point(x, message.Bottom + 20)
+                    x += button.Width + 10
+                    choices.Add(button)
                 Next
-                layout.Controls.Add(buttonRow)
-                frm.Controls.Add(layout)
-                frm.AcceptButton = CType(buttonRow.Controls(Math.Min(CInt(defaultButton) \ &H100, results.Length - 1)), Button)
+                frm.ClientSize = New Size(Math.Max(message.Right, x) + 20, choices(0).Bottom + 20)
+                frm.AcceptButton = choices(Math.Min(CInt(defaultButton) \ &H100, results.Length - 1))
                 Return frm.ShowDialog()
             End Using
         End Function
