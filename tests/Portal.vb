@@ -26,7 +26,11 @@ Public Class Station
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Reader.Stop()
-        If SavedConfig IsNot Nothing Then File.WriteAllBytes(ConfigFile, SavedConfig)
+        If SavedConfig IsNot Nothing Then
+            File.WriteAllBytes(ConfigFile, SavedConfig)
+        Else
+            File.Delete(ConfigFile)
+        End If
     End Sub
 
 End Class
