@@ -151,6 +151,7 @@ Partial Class FrmOptions
         Me.dgvAntennae.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
         DataGridViewCellStyle3.Font = New System.Drawing.Font("Microsoft Sans Serif", 20.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.dgvAntennae.RowsDefaultCellStyle = DataGridViewCellStyle3
+        Me.dgvAntennae.RowTemplate.Height = 40
         Me.dgvAntennae.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgvAntennae.Size = New System.Drawing.Size(645, 347)
         Me.dgvAntennae.TabIndex = 105
