@@ -42,9 +42,10 @@ Namespace RenleTro.Logger
             End SyncLock
         End Sub
 
+        ''' <summary>Adds the logger unless an equal one is held already.</summary>
         Public Shared Sub Add(logger As LoggerBase)
             SyncLock Loggers
-                Loggers.Add(logger)
+                If Not Loggers.Contains(logger) Then Loggers.Add(logger)
             End SyncLock
         End Sub
 
