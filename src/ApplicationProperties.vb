@@ -122,6 +122,8 @@ Public Class AppConfig
         Me.CoreEndPointName = myDefaultCoreEndPointName
         Me.StationName = myDefaultStationName
         Me.PrinterIPAddress = myDefaultPrinterIPAddress
+        Me.G400IPAddress = myDefaultG400IpAddress
+        Me.G400IPPort = myDefaultG400IpPort
         Me.MessageTimeOut_Seconds = myDefaultMessageTImeOut_Seconds
         Me.CurrentDate = #12/14/2021#
         Me.Impinj_Reader_Address = myDefaultPrinterIPAddress

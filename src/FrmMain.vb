@@ -373,8 +373,8 @@ Public Class FrmMain
 
     Private Sub dgvTagItems_Scroll(ByVal sender As Object, ByVal e As ScrollEventArgs) Handles dgvTagItems.Scroll
 
-        ' Keep the scrollbar in step with the grid
-        dgvScrollBar.Value = e.NewValue
+        ' Keep the scrollbar in step with the grid's vertical scrolling
+        If e.ScrollOrientation = ScrollOrientation.VerticalScroll Then dgvScrollBar.Value = e.NewValue
 
     End Sub
 
@@ -858,18 +858,19 @@ Public Class FrmMain
                     For Each ta As LLRPControl.TagActivity In tagList
 
                         antUserID = ""
-                        ' Return leaves the handler, so the tags after an unmapped antenna in this
-                        ' batch are not processed.
+                        antPortal = ""
+                        ' A tag on an unmapped antenna is skipped, and the rest of the batch is
+                        ' processed.
                         If Me.mAntMapping.ContainsKey(String.Format("Antenna-{0}", ta.Antenna)) Then
                             antUserID = mAntMapping.Item(String.Format("Antenna-{0}", ta.Antenna))
                         Else
                             ''Antenna Not Configured on Reader so ignore current tag read and process rest of Stream
-                            Return
+                            Continue For
                         End If
 
                         ' Replaces the reader antenna number with the server's AntennaID and takes
                         ' its portal. With no match, antUserID stays the reader number and
-                        ' antPortal keeps the previous tag's portal.
+                        ' antPortal stays empty.
                         For Each antMaster As AntennaMaster In mAntennas
                             If antMaster.RFIDAntenna = CDbl(antUserID) Then
                                 antPortal = antMaster.PortalName
@@ -892,10 +893,11 @@ Public Class FrmMain
                                 Dim tagTypeName As String = ""
 
                                 Try
-                                    ' bell_tidstruct is declared once per batch, so if this call
-                                    ' throws it keeps the previous tag's value.
+                                    ' bell_tidstruct is declared once per batch, so it is cleared
+                                    ' if this call throws, and no previous tag's value is kept.
                                     bell_tidstruct = Zenvilix128.TryConvertTagHexToZenvilix128(ta.EPCTag.GetHexStringFull())
                                 Catch ex As Exception
+                                    bell_tidstruct = Nothing
 
                                 End Try
 

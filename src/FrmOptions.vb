@@ -62,7 +62,7 @@ Public Class FrmOptions
 
         lblVersion.Text = "Version " & My.Application.Info.Version.ToString
 
-        lblStation.Text = "Station: " & CurrentStation.Name
+        lblStation.Text = "Station: " & CurrentStation?.Name
 
         ' View-only mode disables the pages' contents, but the menu, OK and the logging toggle
         ' stay usable.
@@ -99,11 +99,9 @@ Public Class FrmOptions
         cbEnableVerboseLogging.Checked = App.Configuration.VerboseLoggingEnabled
 
         If AntennaList IsNot Nothing Then
-            ' Reversing and then inserting each antenna at row 0 leaves the grid in the list's
-            ' original order. The caller's list itself stays reversed, because Reverse works in
-            ' place.
-            AntennaList.Reverse()
-            For Each a As AntennaMaster In AntennaList
+            ' Inserting each antenna at row 0 from a reversed copy leaves the grid in the list's
+            ' original order. The caller's list itself is not reversed.
+            For Each a As AntennaMaster In Enumerable.Reverse(AntennaList)
                 dgvAntennae.Rows.Insert(0, New Object() {a.AntennaID, a.PortalName, a.TxPower, a.RxSensitivity, a.Enabled})
             Next
         End If
@@ -255,6 +253,7 @@ Public Class FrmOptions
 
         Catch ex As Exception
             AppLogger.LogMsg(LogLevel.Error, "Options save failure", ex)
+            Return False
         End Try
 
         Return True

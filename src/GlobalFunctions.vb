@@ -16,7 +16,7 @@ Module GlobalFunctions
     End Function
 
     Public Function RemoveIllegalCharsInFileName(ByVal fileName As String) As String
-        Return RemoveIllegalCharsInFileName(fileName, CChar(String.Empty))
+        Return String.Concat(fileName.Split(IO.Path.GetInvalidFileNameChars()))
     End Function
 
     Public Function RemoveIllegalCharsInFileName(ByVal fileName As String, ByVal replacementChar As Char) As String

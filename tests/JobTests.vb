@@ -73,8 +73,18 @@ Public Class JobTests
                 Read("1 " & Zenvilix & " TID-A -55")
                 WaitFor(Function() main.dgvTagItems.Rows.Count = 3)
                 Assert.Equal("Y", main.dgvTagItems.Rows(0).Cells(6).Value)
+
+                ' A read on an unmapped antenna is dropped; the rest of its batch goes on.
+                CallPrivate(main, "mRFIDCtrl_OnTagsObservedT", Nothing, New ArrayList From {Tag(9, "TID-U"), Tag(1, "TID-M")})
+                Assert.Equal(4, main.dgvTagItems.Rows.Count)
+                Assert.Equal(Zenvilix & " Dock Door A 11 Cabinet 1234 N", Cells(main, 0))
             End Sub)
     End Sub
+
+    Private Shared Function Tag(antenna As Integer, tid As String) As RenleTro.RFID.Impinj.LLRPControl.TagActivity
+        Return New RenleTro.RFID.Impinj.LLRPControl.TagActivity With {
+            .Antenna = antenna, .EPCTag = New RenleTro.RFID.Impinj.LLRPControl.EPCValue(Zenvilix), .SerializedTIDString = tid, .RSSI = -50}
+    End Function
 
     <Fact>
     Public Sub J4_TheGridKeepsAtMostMaxTagsOnScreen()
@@ -159,10 +169,25 @@ Public Class JobTests
                 Assert.Contains("<add key=""StationName"" value=""Gate 7"" />", File.ReadAllText(Station.ConfigFile))
                 Assert.Equal(1, App.Configuration.Max_Tags_On_Screen)
             End Sub)
+
+        ' Options open without the core, so a wrong endpoint can be put right.
+        Prepare()
+        App.Configuration.CoreEndPointName = "netTcp_Nowhere"
+        Show(Sub(main)
+                 WaitFor(Function() main.lblCoreStatus.Text.EndsWith(": Unable to communicate"))
+                 Using dialogs As New Dialogs()
+                     Options(main, dialogs, Password, Sub(f)
+                         f.txtCoreEndpointName.Text = "netTcp_CoreMain"
+                         f.btnOK.PerformClick()
+                     End Sub)
+                 End Using
+                 WaitFor(Function() main.lblCoreStatus.Text.EndsWith(": Communicating"), 20)
+             End Sub, waitForCore:=False)
     End Sub
 
     <Fact>
     Public Sub J8_RfidPageRefusesBadAntennasAndSendsGoodOnesToCoreAndReader()
+        Dim keptOpen As Boolean
         Run(Sub(main)
                 Using dialogs As New Dialogs()
                     Options(main, dialogs, Password, Sub(f)
@@ -170,6 +195,8 @@ Public Class JobTests
                         Dim first As DataGridViewRow = f.dgvAntennae.Rows(0)
                         TryOK(first.Cells(2), "32.6", f)
                         TryOK(first.Cells(3), "-71", f)
+                        TryOK(first.Cells(2), "abc", f)
+                        keptOpen = f.DialogResult = DialogResult.None
                         TryOK(f.dgvAntennae.Rows(1).Cells(0), first.Cells(0).Value, f)
                         first.Cells(2).Value = "25"
                         f.txtRescanResetTimer.Text = "5"
@@ -178,6 +205,7 @@ Public Class JobTests
                     Assert.Equal({"Incorrect Data: Tx Power value is out of range. Please enter value between 10 and 32.5",
                                   "Incorrect Data: Rx Sensitivity value is out of range. Please enter an integer value between -70 and -30",
                                   "Incorrect Data: Duplicate Antennae"}, dialogs.Seen)
+                    Assert.True(keptOpen, "a value that is no number closed Options as saved")
                 End Using
                 Dim data As XElement = XElement.Load(CoreData)
                 Assert.Equal("25", data.<Station>.<Antenna>.First().@TxPower)
@@ -231,11 +259,18 @@ Public Class JobTests
                 main.dgvScrollBar.GetType().GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
                     Invoke(main.dgvScrollBar, {New ScrollEventArgs(ScrollEventType.ThumbPosition, 3)})
                 Assert.Equal(3, main.dgvTagItems.FirstDisplayedScrollingRowIndex)
+
+                ' The scrollbar follows the grid's vertical scrolling, not its horizontal.
+                Dim gridScroll As Reflection.MethodInfo = GetType(DataGridView).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                gridScroll.Invoke(main.dgvTagItems, {New ScrollEventArgs(ScrollEventType.ThumbPosition, 2, ScrollOrientation.VerticalScroll)})
+                gridScroll.Invoke(main.dgvTagItems, {New ScrollEventArgs(ScrollEventType.ThumbPosition, 500, ScrollOrientation.HorizontalScroll)})
+                Assert.Equal(2, main.dgvScrollBar.Value)
             End Sub)
     End Sub
 
     <Fact>
     Public Sub J12_AnUnreadableConfigIsMovedAsideAndDefaultsAreUsed()
+        Assert.Equal("ab", GlobalFunctions.RemoveIllegalCharsInFileName("a/b"))
         Dim saved As Byte() = File.ReadAllBytes(Station.ConfigFile)
         Const Unreadable As String = "<configuration><AppConfig><add key=""Max_Tags_On_Screen"" value=""many"" /></AppConfig></configuration>"
         File.WriteAllText(Station.ConfigFile, Unreadable)

@@ -110,8 +110,8 @@ Public Module Portal
         Return String.Join(" ", main.dgvTagItems.Rows(row).Cells.Cast(Of DataGridViewCell)().Where(Function(c) c.ColumnIndex <> 5).Select(Function(c) CStr(c.Value)))
     End Function
 
-    Public Sub CallPrivate(target As Object, name As String)
-        target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, Nothing)
+    Public Sub CallPrivate(target As Object, name As String, ParamArray args() As Object)
+        target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
     End Sub
 
 End Module
