@@ -169,9 +169,8 @@ Public Class FrmMain
             mReaderCanError = False
 
             Dim authResult As Boolean
-            Dim x_str As String = App.Configuration.InstalledResourceCode
             Dim is_cancelled As Boolean = False
-            authResult = Me.CheckPasswordEntry(x_str, is_cancelled)
+            authResult = Me.CheckPasswordEntry(App.Configuration.InstalledResourceCode, is_cancelled)
 
             If Not authResult Then
 
@@ -231,7 +230,7 @@ Public Class FrmMain
 
                 If (portal_name <> App.Configuration.StationName) Then
                     lblStationName.Text = "Portal Name:  " + App.Configuration.StationName
-                    lblStationName.Left = CInt(CDbl(Me.Width) / 2 - CDbl(lblStationName.Width) / 2)
+                    lblStationName.Left = CInt(Me.Width / 2 - lblStationName.Width / 2)
                 End If
 
                 If (App.Configuration.VerboseLoggingEnabled) Then
@@ -252,10 +251,10 @@ Public Class FrmMain
                         ant_tx_list.Add(CDbl(ant_pwr_list_item))
                     Next
 
-                    'Max Throughput Values
-                    Dim ant_max_thrpt_list As List(Of String) = App.Configuration.AntRxSens_dBm.Split("/"c).ToList()
-                    For Each ant_max_thrpt_list_item As String In ant_max_thrpt_list
-                        ant_rx_list.Add(CInt(ant_max_thrpt_list_item))
+                    'RxSens Values
+                    Dim ant_rx_sens_list As List(Of String) = App.Configuration.AntRxSens_dBm.Split("/"c).ToList()
+                    For Each ant_rx_sens_list_item As String In ant_rx_sens_list
+                        ant_rx_list.Add(CInt(ant_rx_sens_list_item))
                     Next
 
                     'Ant Enable List
@@ -396,7 +395,7 @@ Public Class FrmMain
             tagsProcessingList.Clear()
         Else
             ' Restores the daily count saved by the last accepted read.
-            Me.numTagsReadDaily = CInt(App.Configuration.Tags_Read_Count)
+            Me.numTagsReadDaily = App.Configuration.Tags_Read_Count
         End If
 
         Try
@@ -411,10 +410,10 @@ Public Class FrmMain
                 ant_tx_list.Add(CDbl(ant_pwr_list_item))
             Next
 
-            'Max Throughput Values
-            Dim ant_max_thrpt_list As List(Of String) = App.Configuration.AntRxSens_dBm.Split("/"c).ToList()
-            For Each ant_max_thrpt_list_item As String In ant_max_thrpt_list
-                ant_rx_list.Add(CInt(ant_max_thrpt_list_item))
+            'RxSens Values
+            Dim ant_rx_sens_list As List(Of String) = App.Configuration.AntRxSens_dBm.Split("/"c).ToList()
+            For Each ant_rx_sens_list_item As String In ant_rx_sens_list
+                ant_rx_list.Add(CInt(ant_rx_sens_list_item))
             Next
 
             'Ant Enable List
@@ -435,16 +434,16 @@ Public Class FrmMain
         Call Me.ResetTagCountCheck()
 
         lblTagCount.Text = String.Format(lblTagCount.Tag.ToString, numTagsReadDaily)
-        lblTagCount.Left = CInt(CDbl(Me.Width) / 2 - CDbl(lblTagCount.Width) / 2)
+        lblTagCount.Left = CInt(Me.Width / 2 - lblTagCount.Width / 2)
 
         ' Set the station name
-        If Not (CStr(App.Configuration.StationName) = "") Then
+        If Not (App.Configuration.StationName = "") Then
             lblStationName.Text = "Portal Name:  " + App.Configuration.StationName
         Else
             lblStationName.Text = ""
         End If
 
-        lblStationName.Left = CInt(CDbl(Me.Width) / 2 - CDbl(lblStationName.Width) / 2)
+        lblStationName.Left = CInt(Me.Width / 2 - lblStationName.Width / 2)
 
         ' Persists a reset count and the check time written by ResetTagCountCheck.
         App.Configuration.Write()
@@ -516,7 +515,7 @@ Public Class FrmMain
             numTagsReadDaily = 0
             numTagsReadBatch = 0
             lblTagCount.Text = String.Format(lblTagCount.Tag.ToString, numTagsReadDaily)
-            lblTagCount.Left = CInt(CDbl(Me.Width) / 2 - CDbl(lblTagCount.Width) / 2)
+            lblTagCount.Left = CInt(Me.Width / 2 - lblTagCount.Width / 2)
             App.Configuration.Tags_Read_Count = 0
             dgvTagItems.Rows.Clear()
             dgvScrollBar.Maximum = dgvTagItems.RowCount + 3
@@ -529,7 +528,7 @@ Public Class FrmMain
             numTagsReadDaily = 0
             numTagsReadBatch = 0
             lblTagCount.Text = String.Format(lblTagCount.Tag.ToString, numTagsReadDaily)
-            lblTagCount.Left = CInt(CDbl(Me.Width) / 2 - CDbl(lblTagCount.Width) / 2)
+            lblTagCount.Left = CInt(Me.Width / 2 - lblTagCount.Width / 2)
             App.Configuration.Tags_Read_Count = 0
             dgvTagItems.Rows.Clear()
             dgvScrollBar.Maximum = dgvTagItems.RowCount + 3
@@ -613,7 +612,7 @@ Public Class FrmMain
         End Select
 
         ' Set the Antenna Resource Code to the Reader by calling the SetRFID Config
-        If CStr(App.Configuration.AntUserId) <> "" Or Not mIsCoreCommunicating Then
+        If App.Configuration.AntUserId <> "" Or Not mIsCoreCommunicating Then
 
             ' Event handlers are attached only in this branch. m_ShutdownRFIDConnection removes
             ' the same three.
@@ -694,9 +693,7 @@ Public Class FrmMain
 
                 AppLogger.LogMsg(LogLevel.Input, "CreateWaitThreads", mRFIDCtrl_isConnected.ToString())
 
-                ' This evaluates as (isConnected = True) = True, which is the same as testing
-                ' isConnected.
-                If isConnected = True = True Then
+                If isConnected Then
 
                     'Sets the Current Reader Factory Settings
                     If isReaderConnecting = True Then
@@ -958,8 +955,8 @@ Public Class FrmMain
 
                                         ' One read adds one row, so removing the row at the limit
                                         ' index keeps the grid at Max_Tags_On_Screen.
-                                        If Me.dgvTagItems.Rows.Count > CInt(App.Configuration.Max_Tags_On_Screen) Then
-                                            dgvTagItems.Rows.RemoveAt(CInt(App.Configuration.Max_Tags_On_Screen))
+                                        If Me.dgvTagItems.Rows.Count > App.Configuration.Max_Tags_On_Screen Then
+                                            dgvTagItems.Rows.RemoveAt(App.Configuration.Max_Tags_On_Screen)
                                         End If
 
                                         dgvScrollBar.Maximum = dgvTagItems.RowCount + 3
@@ -971,7 +968,7 @@ Public Class FrmMain
                                         '' Adds the Batch count to the RowHeader Indicator
                                         dgvTagItems.Rows(0).HeaderCell.Value = numTagsReadBatch.ToString
                                         lblTagCount.Text = String.Format(lblTagCount.Tag.ToString, numTagsReadDaily)
-                                        lblTagCount.Left = CInt(CDbl(Me.Width) / 2 - CDbl(lblTagCount.Width) / 2)
+                                        lblTagCount.Left = CInt(Me.Width / 2 - lblTagCount.Width / 2)
                                         App.Configuration.Tags_Read_Count = Me.numTagsReadDaily
 
                                         ' Written on every accepted read so the daily count
@@ -1088,8 +1085,8 @@ Public Class FrmMain
                     lblCoreStatus.ForeColor = Color.Black
 
                     mNET.GetStationByAuth(mStation)
-                    lblStationName.Text = If(CStr(App.Configuration.StationName) = "", "", "Portal Name:  " + App.Configuration.StationName)
-                    lblStationName.Left = CInt(CDbl(Me.Width) / 2 - CDbl(lblStationName.Width) / 2)
+                    lblStationName.Text = If(App.Configuration.StationName = "", "", "Portal Name:  " + App.Configuration.StationName)
+                    lblStationName.Left = CInt(Me.Width / 2 - lblStationName.Width / 2)
                     mAntennas = mNET.GetAntennaListByStation(mStation.Name)
 
                     ' Set the Reader and Core into Sync
