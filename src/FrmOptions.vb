@@ -121,7 +121,7 @@ Public Class FrmOptions
     ''' <param name="c"></param>
     ''' <param name="e"></param>
     Private Sub btnOK_Click(ByVal c As Object, ByVal e As EventArgs) Handles btnOK.Click
-        Dim Antels As New List(Of String)
+        Dim AntennaIds As New List(Of String)
 
         If ValidateForm() Then
 
@@ -130,14 +130,14 @@ Public Class FrmOptions
                     BigMessageBox.Show("Antenna missing", "Incorrect Data", MessageBoxButtons.OK, MessageBoxIcon.Stop)
                     Exit Sub
                 Else
-                    Antels.Add(r.Cells(0).Value.ToString)
+                    AntennaIds.Add(r.Cells(0).Value.ToString)
                 End If
 
             Next
 
             ' An ID is a duplicate if it appears more than once. For example, IDs "1","2","1" are
             ' rejected because "1" counts 2. The check is quadratic in the row count.
-            If Antels.Where(Function(Ant) Antels.Where(Function(aNt2) Ant = aNt2).Count() > 1).Distinct().Count() > 0 Then
+            If AntennaIds.Where(Function(AntennaId) AntennaIds.Where(Function(OtherId) AntennaId = OtherId).Count() > 1).Distinct().Count() > 0 Then
                 BigMessageBox.Show("Duplicate Antennae", "Incorrect Data", MessageBoxButtons.OK, MessageBoxIcon.Stop)
                 Exit Sub
             End If
