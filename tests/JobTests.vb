@@ -7,7 +7,7 @@ Public Class JobTests
     Private Const Zenvilix As String = "5A01000004D200000000000000000001"
 
     <Fact>
-    Public Sub J1_StartRestoresTodaysCountAndResetsAnOldOne()
+    Public Sub StartRestoresTodaysCountAndResetsAnOldOne()
         Prepare()
         App.Configuration.Tags_Read_Count = 7
         Show(Sub(main)
@@ -20,7 +20,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J2_ReaderGetsTheSetUpAndAMissingReaderShowsTheStartupBox()
+    Public Sub ReaderGetsTheSetUpAndAMissingReaderShowsTheStartupBox()
         Run(Sub(main)
                 WaitFor(Function() Station.ReaderLog.ToString().Contains("received: ANTENNA 2 True 30 -70"))
                 Assert.Contains("received: MODE MaxThroughput Session2 Dual_Target", Station.ReaderLog.ToString())
@@ -36,7 +36,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J3_CoreLoginCopiesTheAntennasAndAWrongKeyFails()
+    Public Sub CoreLoginCopiesTheAntennasAndAWrongKeyFails()
         App.Configuration.AntUserId = ""
         Run(Sub(main)
                 Assert.Equal("1/2", App.Configuration.AntUserId)
@@ -55,7 +55,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J4_AcceptedReadsGoOnTopOfTheGridAndToTheCore()
+    Public Sub AcceptedReadsGoOnTopOfTheGridAndToTheCore()
         Run(Sub(main)
                 Read("1 " & Zenvilix & " TID-A -55")
                 Read("2 300833B2DDD9014000000001 TID-B -60")
@@ -87,7 +87,7 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub J4_TheGridKeepsAtMostMaxTagsOnScreen()
+    Public Sub TheGridKeepsAtMostMaxTagsOnScreen()
         Run(Sub(main)
                 App.Configuration.Max_Tags_On_Screen = 2
                 For Each tid As String In {"T1", "T2", "T3"}
@@ -99,7 +99,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J5_DailyResetClearsCountsGridAndHistoryOncePerCrossing()
+    Public Sub DailyResetClearsCountsGridAndHistoryOncePerCrossing()
         Run(Sub(main)
                 Read("1 " & Zenvilix & " TID-R -55")
                 WaitFor(Function() main.dgvTagItems.Rows.Count = 1)
@@ -132,7 +132,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J6_OptionsAskForTheAdminPassword()
+    Public Sub OptionsAskForTheAdminPassword()
         Run(Sub(main)
                 Using dialogs As New Dialogs()
                     dialogs.Answer(Of FrmEnterPassword)(Sub(f) EnterPassword(f, "wrong"))
@@ -149,7 +149,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J7_GeneralPageRefusesBadFieldsAndSavesGoodOnes()
+    Public Sub GeneralPageRefusesBadFieldsAndSavesGoodOnes()
         Run(Sub(main)
                 Using dialogs As New Dialogs()
                     Options(main, dialogs, Password, Sub(f)
@@ -186,7 +186,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J8_RfidPageRefusesBadAntennasAndSendsGoodOnesToCoreAndReader()
+    Public Sub RfidPageRefusesBadAntennasAndSendsGoodOnesToCoreAndReader()
         Dim keptOpen As Boolean
         Run(Sub(main)
                 Using dialogs As New Dialogs()
@@ -219,7 +219,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J9_SecurityPageChangesTheAdminPassword()
+    Public Sub SecurityPageChangesTheAdminPassword()
         Run(Sub(main)
                 Using dialogs As New Dialogs()
                     Options(main, dialogs, Password, Sub(f)
@@ -236,7 +236,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J10_ExitSavesTheWindowAndTheLastCheck()
+    Public Sub ExitSavesTheWindowAndTheLastCheck()
         Run(Sub(main)
                 main.SetBounds(5, 6, 600, 640)
                 App.Configuration.Previous_Time_Interval = DateTime.Now.AddDays(-3)
@@ -250,7 +250,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J11_TheSideScrollbarScrollsTheGrid()
+    Public Sub TheSideScrollbarScrollsTheGrid()
         Run(Sub(main)
                 For i As Integer = 1 To 9
                     Read("1 " & Zenvilix & " TID-S" & i & " -55")
@@ -269,12 +269,12 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J12_AnUnreadableConfigIsMovedAsideAndDefaultsAreUsed()
+    Public Sub AnUnreadableConfigIsMovedAsideAndDefaultsAreUsed()
         Assert.Equal("ab", GlobalFunctions.RemoveIllegalCharsInFileName("a/b"))
         Dim saved As Byte() = File.ReadAllBytes(Station.ConfigFile)
         Const Unreadable As String = "<configuration><AppConfig><add key=""Max_Tags_On_Screen"" value=""many"" /></AppConfig></configuration>"
         File.WriteAllText(Station.ConfigFile, Unreadable)
-        Dim domain As AppDomain = AppDomain.CreateDomain("J12", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        Dim domain As AppDomain = AppDomain.CreateDomain("UnreadableConfig", Nothing, AppDomain.CurrentDomain.SetupInformation)
         Try
             domain.DoCallBack(AddressOf ReadSettings)
             Assert.Equal(10, domain.GetData("max tags"))
